@@ -1,7 +1,8 @@
 #!/usr/bin/env bash
 # Desktop stand-in for this machine: makes HKCU\Control Panel\Desktop with a WallPaper value in Mono's
-# registry (a Windows profile always has it) when it is missing, then runs the given command under Xvfb
-# when there is no display, with MONO_IOMAP=all since the program joins paths with backslashes.
+# registry (a Windows profile always has it) when it is missing, then runs the given command with
+# MONO_IOMAP=all (the program joins paths with backslashes), under Xvfb with the openbox window manager
+# (which minimizes windows) when there is no display.
 key="$HOME/.mono/registry/CurrentUser/control panel/desktop"
 if [ ! -f "$key/values.xml" ]; then
     mkdir -p "$key"
@@ -9,6 +10,6 @@ if [ ! -f "$key/values.xml" ]; then
 fi
 export MONO_IOMAP=all
 if [ -z "${DISPLAY:-}" ]; then
-    exec xvfb-run -a "$@"
+    exec xvfb-run -a -s "-screen 0 1024x768x24" bash -c 'openbox >/dev/null 2>&1 & exec "$@"' bash "$@"
 fi
 exec "$@"
