@@ -500,7 +500,7 @@ Public Class MainForm
 
         ' Create a new shortcut in the Startup folder
         newShortcut = Shell.CreateShortcut(System.Environment.GetFolderPath(System.Environment.SpecialFolder.Startup) & _
-          "\" & System.IO.Path.GetFileName(exePath) & ".lnk")
+          "\wpapers.lnk")
 
         ' Get the path to the Startup folder
         DesktopPath = System.Environment.GetFolderPath(System.Environment.SpecialFolder.Startup)
