@@ -29,23 +29,9 @@ Public Class Wallpaper
         End If
 
         Dim key As RegistryKey = Registry.CurrentUser.OpenSubKey("Control Panel\Desktop", True)
-        Select Case style
-            Case WallpaperStyle.Tile
-                key.SetValue("WallpaperStyle", "0")
-                key.SetValue("TileWallpaper", "1")
-            Case WallpaperStyle.Center
-                key.SetValue("WallpaperStyle", "0")
-                key.SetValue("TileWallpaper", "0")
-            Case WallpaperStyle.Stretch
-                key.SetValue("WallpaperStyle", "2")
-                key.SetValue("TileWallpaper", "0")
-            Case WallpaperStyle.Fit
-                key.SetValue("WallpaperStyle", "6")
-                key.SetValue("TileWallpaper", "0")
-            Case WallpaperStyle.Fill
-                key.SetValue("WallpaperStyle", "10")
-                key.SetValue("TileWallpaper", "0")
-        End Select
+        'WallpaperStyle for Tile, Center, Stretch, Fit and Fill; only Tile tiles
+        key.SetValue("WallpaperStyle", {"0", "0", "2", "6", "10"}(style))
+        key.SetValue("TileWallpaper", If(style = WallpaperStyle.Tile, "1", "0"))
         key.Close()
 
         SystemParametersInfo(SPI_SETDESKWALLPAPER, 0, path, SPIF_UPDATEINIFILE Or SPIF_SENDWININICHANGE)
