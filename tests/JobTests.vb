@@ -36,7 +36,7 @@ Public Class JobTests
         Dim file = Picture("a.bmp")
         Assert.Equal(file, Browse(f, file))
         Assert.NotNull(f.picturebox1.Image)
-        Assert.Equal("", Browse(Start(), Nothing))
+        Assert.Equal(file, Browse(f, Nothing))
     End Sub
 
     <Fact>
