@@ -30,6 +30,12 @@ Public Class JobTests
         Return Field(f, "textbox1").Text
     End Function
 
+    'Chooses the position and clicks Set Wallpaper
+    Private Shared Sub SetWallpaper(f As MainForm, position As String)
+        f.ComboBox1.SelectedItem = position
+        CType(Field(f, "btnSetWallpaper"), Button).PerformClick()
+    End Sub
+
     <Fact>
     Public Sub BrowsePutsThePictureInLocationAndPreview()
         Dim f = Start()
@@ -44,16 +50,14 @@ Public Class JobTests
         Dim f = Start()
         Dim file = Picture("a.bmp")
         Browse(f, file)
-        f.ComboBox1.SelectedItem = "Tile"
         f.Timer1.Enabled = True
-        CType(Field(f, "btnSetWallpaper"), Button).PerformClick()
+        SetWallpaper(f, "Tile")
         Assert.Equal(file, Desktop())
         Assert.Equal("0", DesktopValue("WallpaperStyle"))
         Assert.Equal("1", DesktopValue("TileWallpaper"))
         Assert.False(f.Timer1.Enabled)
         Assert.True(f.Button4.Enabled)
-        f.ComboBox1.SelectedItem = "Stretch"
-        CType(Field(f, "btnSetWallpaper"), Button).PerformClick()
+        SetWallpaper(f, "Stretch")
         Assert.Equal("2", DesktopValue("WallpaperStyle"))
         Assert.Equal("0", DesktopValue("TileWallpaper"))
     End Sub
@@ -167,8 +171,7 @@ Public Class JobTests
         Dim f = Start()
         Dim file = Picture("a.bmp")
         Browse(f, file)
-        f.ComboBox1.SelectedItem = "Center"
-        CType(Field(f, "btnSetWallpaper"), Button).PerformClick()
+        SetWallpaper(f, "Center")
         f.Close()
         Dim g = Start()
         Assert.Equal(file, Field(g, "textbox1").Text)
