@@ -15,7 +15,7 @@ Public Class MainForm
         End If
 
         My.Settings.tekstboxx = TextBox2.Text
-        My.Settings.lastchangeimage = TextBox2.Text + "\change.bmp"
+        My.Settings.lastchangeimage = Path.Combine(TextBox2.Text, "change" & DateTime.Now.Hour & ".bmp")
         My.Settings.lastimage = OpenFileDialog1.FileName
 
         My.Settings.tajmer = Timer1.Enabled
@@ -56,7 +56,7 @@ Public Class MainForm
         If File.Exists(img) Then
             picturebox1.Image = Image.FromFile(img)
         End If
-        textbox1.Text = My.Settings.tekstboxx
+        If String.IsNullOrEmpty(textbox1.Text) Then textbox1.Text = My.Settings.tekstboxx
         Dim imgss As String = My.Settings.lastchangeimage
         If File.Exists(imgss) Then
             picturebox1.Image = Image.FromFile(imgss)
