@@ -134,28 +134,28 @@ Public Class MainForm
         End If
     End Sub
 
-    Private ReadOnly Property SelectedWallpaperStylee() As WallpaperStylee
+    Private ReadOnly Property SelectedWallpaperStyle() As WallpaperStyle
         Get
 
             If ComboBox1.SelectedItem = "Fill" Then
 
-                Return WallpaperStylee.Fill
+                Return WallpaperStyle.Fill
 
             ElseIf ComboBox1.SelectedItem = "Tile" Then
 
-                Return WallpaperStylee.Tile
+                Return WallpaperStyle.Tile
 
             ElseIf ComboBox1.SelectedItem = "Fit" Then
 
-                Return WallpaperStylee.Fit
+                Return WallpaperStyle.Fit
 
             ElseIf ComboBox1.SelectedItem = "Stretch" Then
 
-                Return WallpaperStylee.Stretch
+                Return WallpaperStyle.Stretch
 
             ElseIf ComboBox1.SelectedItem = "Center" Then
 
-                Return WallpaperStylee.Center
+                Return WallpaperStyle.Center
 
             End If
 
@@ -166,7 +166,7 @@ Public Class MainForm
     Private Sub btnSetWallpaper_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSetWallpaper.Click
         Dim tekst = OpenFileDialog1.FileName
         If Not String.IsNullOrEmpty(wallpaperFileName) And textbox1.Text = tekst Then
-            obicanwallpaper.SetDesktopWallpaperr(wallpaperFileName, SelectedWallpaperStylee)
+            Wallpaper.SetDesktopWallpaper(wallpaperFileName, SelectedWallpaperStyle)
             TextBox2.Text = textbox1.Text
             Timer1.Enabled = False
             Button4.Enabled = True
@@ -175,7 +175,7 @@ Public Class MainForm
 
 #Region "Wallpapers changing"
 
-    Private ReadOnly Property SelectedWallpaperStyle() As WallpaperStyle
+    Private ReadOnly Property DefaultWallpaperStyle() As WallpaperStyle
 
         Get
             'Check to see if the version of windows is Windows 7 or higher
@@ -403,7 +403,7 @@ Public Class MainForm
             Try
 
                 If hCurrHour = intArray(intSearchLoop) Then Wallpaper.SetDesktopWallpaper(fullPath & _
-                    "\change" & intArray(intSearchLoop) & ".bmp", Me.SelectedWallpaperStyle)
+                    "\change" & intArray(intSearchLoop) & ".bmp", Me.DefaultWallpaperStyle)
             Catch ex As FileNotFoundException
 
             End Try
@@ -414,7 +414,7 @@ Public Class MainForm
             Try
 
                 If hCurrHour = intArray(intSearchLoop) Then Wallpaper.SetDesktopWallpaper(fullPath & _
-                    "\change" & intArray(intSearchLoop) & ".bmp", Me.SelectedWallpaperStyle)
+                    "\change" & intArray(intSearchLoop) & ".bmp", Me.DefaultWallpaperStyle)
             Catch ex As FileNotFoundException
 
             End Try
