@@ -64,7 +64,7 @@ Public Class MainForm
         TextBox2.Text = My.Settings.tekstboxx
         If My.Settings.tajmer = True And GetCurrentWallpaper() = My.Settings.pozadinaregistri Then
             Timer1.Enabled = My.Settings.tajmer
-            supersecretformula()
+            SetHourWallpaper()
         End If
         LoadAtStartupToolStripMenuItem.Checked = My.Settings.kvacicaload
         DontLoadAtStartupToolStripMenuItem.Checked = My.Settings.kvacicane
@@ -370,7 +370,7 @@ Public Class MainForm
                 TextBox2.Text = textbox1.Text
                 Timer1.Enabled = True
 
-                supersecretformula()
+                SetHourWallpaper()
 
                 Button4.Enabled = False
             End If
@@ -383,11 +383,11 @@ Public Class MainForm
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
         Timer1.Enabled = True
 
-        supersecretformula()
+        SetHourWallpaper()
     End Sub
 
 #Region "Wallpapers changing"
-    Private Sub supersecretformula()
+    Private Sub SetHourWallpaper()
         Dim wallpapersfolder = My.Computer.FileSystem.GetFileInfo(TextBox2.Text)
         Dim fullPath As String = wallpapersfolder.FullName
         Dim hCurrHour As Integer
