@@ -164,8 +164,7 @@ Public Class MainForm
     End Property
 
     Private Sub btnSetWallpaper_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSetWallpaper.Click
-        Dim tekst = OpenFileDialog1.FileName
-        If Not String.IsNullOrEmpty(wallpaperFileName) And textbox1.Text = tekst Then
+        If Not String.IsNullOrEmpty(wallpaperFileName) And textbox1.Text = OpenFileDialog1.FileName Then
             Wallpaper.SetDesktopWallpaper(wallpaperFileName, SelectedWallpaperStyle)
             TextBox2.Text = textbox1.Text
             Timer1.Enabled = False
@@ -487,7 +486,6 @@ Public Class MainForm
         Dim Shell As Object
 
         Dim newShortcut As Object 'IWshRuntimeLibrary.WshShortcut
-        Dim DesktopPath As String
 
         ' Get the path to the executable
         exePath = System.Reflection.Assembly.GetExecutingAssembly().Location
@@ -502,8 +500,6 @@ Public Class MainForm
         newShortcut = Shell.CreateShortcut(System.Environment.GetFolderPath(System.Environment.SpecialFolder.Startup) & _
           "\wpapers.lnk")
 
-        ' Get the path to the Startup folder
-        DesktopPath = System.Environment.GetFolderPath(System.Environment.SpecialFolder.Startup)
         With newShortcut
 
             ' Set the target of the Shortcut to the executable
